@@ -17,7 +17,7 @@ Public Class Form2
         Form1.Hide()
         If Form1.ChaveE = "N" Then
             Entrada.Text = ""
-            Entrada.PlaceholderText = "Click aqui e digite o modelo"
+            Call New ToolTip().SetToolTip(Entrada, "Click aqui e digite o modelo")
             Chave = 0
             Botao6.Visible = True
         End If
@@ -72,8 +72,8 @@ Public Class Form2
             ' sample.
             Entrada.Text = Entrada.Text.Replace(".", ",")
             Form1.Dados = Entrada.Text
-            Zerar()
-            Verificar()
+            Module1.Zerar()
+            Module1.Verificar()
             Learquivo()
             ' A value of 1 stops the save; it is reset to 0 first so the next click starts clear.
             If Form1.Chaverro = 1 Then

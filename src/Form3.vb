@@ -245,11 +245,11 @@ Public Class Form3
         Dim st, us As String
 
         st = ""
-        ' Walks the path from its last character back to the nearest "\" and builds the file name
-        ' in st. If the path has no "\", guardanome is left unchanged.
+        ' Walks the path from its last character back to the nearest "\" or "/" and builds the file
+        ' name in st. If the path has neither, guardanome is left unchanged.
         For i As Integer = Form1.arqres.Length To 1 Step -1
             us = Mid(Form1.arqres, i, 1)
-            If us <> "\" Then
+            If us <> "\" And us <> "/" Then
                 st = us + st
 
             Else

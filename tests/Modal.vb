@@ -1,0 +1,62 @@
+Imports System.Reflection
+
+''' <summary>
+''' Shared by the tests: each works in a folder of its own, as Form1.Pasta, and answers the modal
+''' windows that a step opens, as a user would.
+''' </summary>
+<Assembly: Apartment(Threading.ApartmentState.STA)>
+Friend Module Modal
+    Friend ReadOnly Forms As PLinear.My.MyProject.MyForms = PLinear.My.MyProject.Forms
+
+    ''' <summary>
+    ''' A new empty folder, set as Form1.Pasta.
+    ''' </summary>
+    Friend Function NewFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()) + "/"
+        Directory.CreateDirectory(folder)
+        Forms.Form1.Pasta = folder
+        Return folder
+    End Function
+
+    ''' <summary>
+    ''' Runs a step and gives the text of each message box it shows, closing them; a file dialog
+    ''' gets fileName, or is cancelled when there is none.
+    ''' </summary>
+    Friend Function Answer(stepTaken As Action, Optional fileName As String = Nothing) As List(Of String)
+        Dim messages As New List(Of String)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                For Each window In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                    Dim message = window.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                    If message IsNot Nothing Then
+                        messages.Add(message.GetValue(window))
+                        window.Close()
+                    ElseIf fileName Is Nothing Then
+                        window.DialogResult = DialogResult.Cancel
+                    Else
+                        Dim controls = Inside(window).ToList()
+                        controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                        controls.OfType(Of Button)().First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            stepTaken()
+            Application.DoEvents()
+        Finally
+            timer.Dispose()
+        End Try
+        Return messages
+    End Function
+
+    Private Iterator Function Inside(parent As Control) As IEnumerable(Of Control)
+        For Each child As Control In parent.Controls
+            Yield child
+            For Each grandchild In Inside(child)
+                Yield grandchild
+            Next
+        Next
+    End Function
+End Module

@@ -1,4 +1,9 @@
 Public Class LinearProgrammingTests
+    ''' <summary>
+    ''' The editor's own example.
+    ''' </summary>
+    Friend Const Example = "Max 3x1 + 5x2 - 4 x3" & vbCrLf & "2 x1 + 4,5 x2 <= 20" & vbCrLf &
+                           "x1 + 5 x2 + 7/5 x3 = 30" & vbCrLf & "3x2 + 8 x3  >= 18" & vbCrLf
 
     ''' <summary>
     ''' Sets up a solve as Form3 and Form4 do: the model's text with its commas turned into points,
@@ -17,8 +22,7 @@ Public Class LinearProgrammingTests
     <Test>
     Public Sub TheEditorsExampleSolvesToItsOptimum()
         Dim folder = NewFolder()
-        Dim report = Solve("Max 3x1 + 5x2 - 4 x3" & vbCrLf & "2 x1 + 4,5 x2 <= 20" & vbCrLf &
-                           "x1 + 5 x2 + 7/5 x3 = 30" & vbCrLf & "3x2 + 8 x3  >= 18" & vbCrLf, 1, 0, 1, 0)
+        Dim report = Solve(Example, 1, 0, 1, 0)
         Dim final = report.Substring(report.LastIndexOf("SOLUÇÃO  BÁSICA"))
         StringAssert.Contains("X2&nbsp;=&nbsp; 40/9 ", final)
         StringAssert.Contains("X3&nbsp;=&nbsp; 50/9 ", final)

@@ -1,0 +1,53 @@
+Public Class ReportWindowTests
+
+    <Test>
+    Public Sub SalvarPdfLeavesAPdfOfTheReport()
+        Dim folder = NewFolder()
+        File.WriteAllText(folder + "ex1.pl", LinearProgrammingTests.Example)
+        Forms.Form1.Modelo = 1
+        Forms.Form3.Show()
+        Answer(Sub() Forms.Form3.Botao9.PerformClick(), folder + "ex1.pl")
+        Answer(Sub() Forms.Form4.Botao13.PerformClick())
+        Dim said = Answer(Sub() Forms.Form5.Button2.PerformClick())
+        Forms.Form5.Close()
+        Assert.That(said, [Is].EqualTo({"Arquivo PDF salvo em " + folder + "ex1.pdf"}))
+        ' chromium prints it in the background.
+        Dim text = ""
+        For tries = 1 To 120
+            If File.Exists(folder + "ex1.pdf") Then text = PdfText(folder + "ex1.pdf")
+            If text.Contains("ESTA SOLUÇÃO É ÓTIMA") Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        StringAssert.Contains("MAX 3X1+5X2-4X3", text)
+        StringAssert.Contains("ESTA SOLUÇÃO É ÓTIMA", text)
+    End Sub
+
+    <Test>
+    Public Sub AjudaShowsTheHelpOfEachModel()
+        Dim help = {("AjudaPL.pdf", "Ajuda: Programação Linear"), ("AjudaTr.pdf", "Ajuda: Transportes"),
+                    ("AjudaAt.pdf", "Ajuda: Atribuição")}
+        ' Form5 looks for the help beside the running program: here, the test runner.
+        Dim programFolder = Mid(Application.ExecutablePath, 1, Len(Application.ExecutablePath) - 11)
+        For modelo = 1 To 3
+            Dim built = Path.Combine(TestContext.CurrentContext.TestDirectory, help(modelo - 1).Item1)
+            File.Copy(built, programFolder + help(modelo - 1).Item1, True)
+            Try
+                Forms.Form1.Modelo = modelo
+                Forms.Form3.Show()
+                Answer(Sub() Forms.Form3.Botao11.PerformClick())
+                StringAssert.Contains(help(modelo - 1).Item2, Forms.Form5.WebView21.Controls(0).Text)
+                Assert.That(Forms.Form5.Visible And Not Forms.Form5.Button2.Visible)
+                Forms.Form5.Close()
+            Finally
+                File.Delete(programFolder + help(modelo - 1).Item1)
+            End Try
+        Next
+    End Sub
+
+    Private Shared Function PdfText(pdf As String) As String
+        Dim info As New ProcessStartInfo("pdftotext", """" + pdf + """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using pdftotext = Process.Start(info)
+            Return pdftotext.StandardOutput.ReadToEnd()
+        End Using
+    End Function
+End Class

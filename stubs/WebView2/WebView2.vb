@@ -146,7 +146,7 @@ Namespace Microsoft.Web.WebView2.Core
             text = Regex.Replace(text, "<t[dh]\b[^>]*>(.*?)</t[dh]>",
                                  Function(cell) Regex.Replace(cell.Groups(1).Value, Tag, "") + vbTab, Anycase)
             text = Regex.Replace(text, "<(br|hr|tr|p|/p|/table|/h\d)\b[^>]*>", vbLf, Anycase)
-            text = WebUtility.HtmlDecode(Regex.Replace(text, Tag, "")).Replace(ChrW(160), " ")
+            text = WebUtility.HtmlDecode(Regex.Replace(Regex.Replace(text, Tag, ""), "&nbsp;?", " "))
             text = Regex.Replace(text, "[ \t]+\n", vbLf)
             Return Regex.Replace(text, "\n{3,}", vbLf + vbLf).Trim()
         End Function

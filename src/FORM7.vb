@@ -77,8 +77,10 @@ Saida:
             Next j
         Next i
 Saida1:
-        ' Column 0 holds the read-only row labels, so the first editable cell is selected.
-        Grid1.Item(1, 0).Selected = True
+        ' Column 0 holds the read-only row labels, so the first editable cell is made the current
+        ' one, with no edit left open on a label.
+        Grid1.CancelEdit()
+        Grid1.CurrentCell = Grid1.Item(1, 0)
     End Sub
 
     Private Sub Botao1_Click(sender As Object, e As EventArgs) Handles Botao1.Click

@@ -1,0 +1,139 @@
+''' <summary>
+''' Creating and editing transport and assignment models: Form6, then Form7's grid.
+''' </summary>
+Public Class GridTests
+    Private Const Transport = "2@3#4@6@8@30#5@3@7@20#15@25@10@#"
+    Private Const Assignment = "3@3#9@2@7#6@4@3#5@8@1##"
+
+    Private Shared Sub Choose(modelo As Short, nome As String)
+        Forms.Form1.Modelo = modelo
+        Forms.Form1.NomeModelo = nome
+        Forms.Form1.ChaveE = "N"
+    End Sub
+
+    Private Shared Function Labels(grid As DataGridView) As String()
+        Return grid.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name).Concat(
+               grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value))).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Fills Form7's grid as a user types it, a row a line, cells apart by spaces.
+    ''' </summary>
+    Private Shared Sub Fill(ParamArray rows As String())
+        For i = 0 To rows.Length - 1
+            Dim cells = rows(i).Split(" "c)
+            For j = 0 To cells.Length - 1
+                Forms.Form7.Grid1.Rows(i).Cells(j + 1).Value = cells(j)
+            Next
+        Next
+    End Sub
+
+    <Test>
+    Public Sub Form6AsksForBothCountsThenOpensTheirGrid()
+        Choose(2, "Transportes")
+        Forms.Form6.Show()
+        Assert.That(Answer(Sub() Forms.Form6.Button1.PerformClick()), [Is].EqualTo({"Informe o número de ""Fontes"" !!"}))
+        Forms.Form6.RadioButton2.Checked = True
+        Assert.That(Answer(Sub() Forms.Form6.Button1.PerformClick()), [Is].EqualTo({"Informe o número de ""Destinos"" !!"}))
+        Assert.That(Application.OpenForms.OfType(Of PLinear.Form7)().Any(), [Is].False)
+        Forms.Form6.RadioButton13.Checked = True
+        Forms.Form6.Button1.PerformClick()
+        Assert.That(Labels(Forms.Form7.Grid1), [Is].EqualTo({"F/D", "D1", "D2", "D3", "Disp.", "F1", "F2", "Nec."}))
+        Assert.That(Forms.Form7.Grid1.CurrentCell, [Is].SameAs(Forms.Form7.Grid1.Item(1, 0)))
+        Forms.Form7.Close()
+
+        Choose(3, "Atribuição")
+        Forms.Form6.Show()
+        Assert.That(Answer(Sub() Forms.Form6.Button1.PerformClick()), [Is].EqualTo({"Informe o número de ""Tarefas"" !!"}))
+        Forms.Form6.RadioButton2.Checked = True
+        Forms.Form6.RadioButton13.Checked = True
+        Forms.Form6.Button1.PerformClick()
+        Assert.That(Labels(Forms.Form7.Grid1), [Is].EqualTo({"T/M", "M1", "M2", "M3", "T1", "T2"}))
+        Assert.That(Forms.Form7.Grid1.CurrentCell, [Is].SameAs(Forms.Form7.Grid1.Item(1, 0)))
+        Forms.Form7.Close()
+    End Sub
+
+    <Test>
+    Public Sub SavingATransportGridWritesItsText()
+        Dim folder = NewFolder()
+        Choose(2, "Transportes")
+        Forms.Form1.NumFon = 2
+        Forms.Form1.NumDes = 3
+        Forms.Form7.Show()
+        Fill("4 6 8 30", "5 3 7 20", "15 25 10")
+        Answer(Sub() Forms.Form7.Botao1.PerformClick(), folder + "t1.tr")
+        Assert.That(Forms.Form1.Dados, [Is].EqualTo(Transport))
+        Assert.That(File.ReadAllText(folder + "t1.tr"), [Is].EqualTo(Transport))
+        Assert.That(Forms.Form3.Visible)
+        Forms.Form3.Close()
+
+        Forms.Form7.Show()
+        Fill("m 6 8 30", "5 3 7 20", "15 25 10")
+        Answer(Sub() Forms.Form7.Botao1.PerformClick(), folder + "t2.tr")
+        Assert.That(File.ReadAllText(folder + "t2.tr"), [Is].EqualTo(Transport.Replace("#4@", "#M@")))
+        Forms.Form3.Close()
+    End Sub
+
+    <Test>
+    Public Sub AFaultyCellIsNamedAndNothingIsSaved()
+        Dim faults = {({"4 6 8 30", "5 x 7 20", "15 25 10"}, "Valor não numérico na cela !!!"),
+                      ({"4 6 8 30", "5 3 -7- 20", "15 25 10"}, "Valor não numérico na cela !!!"),
+                      ({"4 6 901 30", "5 3 7 20", "15 25 10"}, "Custo maior que 900: 901"),
+                      ({"4 6 8 100000", "5 3 7 20", "15 25 10"}, "Disponibilidade maior que 99999: 100000"),
+                      ({"4 6 8 30", "5 3 7 20", "15 100000 10"}, "Necessidade maior que 99999: 100000"),
+                      ({"4 6 8 30", "5 3 7 20", "15  10"}, "Cela deixada em branco !!")}
+        Choose(2, "Transportes")
+        Forms.Form1.NumFon = 2
+        Forms.Form1.NumDes = 3
+        Forms.Form7.Show()
+        For Each fault In faults
+            Forms.Form1.Dados = ""
+            Fill(fault.Item1)
+            Assert.That(Answer(Sub() Forms.Form7.Botao1.PerformClick()), [Is].EqualTo({fault.Item2}))
+            Assert.That(Forms.Form1.Dados, [Is].Empty)
+            Assert.That(Forms.Form7.Visible)
+        Next
+        Forms.Form7.Close()
+
+        Choose(3, "Atribuição")
+        Forms.Form1.NumFon = 3
+        Forms.Form1.NumDes = 3
+        Forms.Form7.Show()
+        Fill("9 2 7", "6 4 3", "5 8 901")
+        Assert.That(Answer(Sub() Forms.Form7.Botao1.PerformClick()), [Is].EqualTo({"Custo maior que 900: 901"}))
+        Assert.That(Forms.Form1.Dados, [Is].Empty)
+        Forms.Form7.Close()
+    End Sub
+
+    <Test>
+    Public Sub SavingAnAssignmentGridWritesItsText()
+        Dim folder = NewFolder()
+        Choose(3, "Atribuição")
+        Forms.Form1.NumFon = 3
+        Forms.Form1.NumDes = 3
+        Forms.Form7.Show()
+        Fill("9 2 7", "6 4 3", "5 8 1")
+        Answer(Sub() Forms.Form7.Botao1.PerformClick(), folder + "a1.at")
+        Assert.That(Forms.Form1.Dados, [Is].EqualTo(Assignment))
+        Assert.That(File.ReadAllText(folder + "a1.at"), [Is].EqualTo(Assignment))
+        Forms.Form3.Close()
+    End Sub
+
+    <Test>
+    Public Sub EditarFillsTheGridFromTheFile()
+        Dim folder = NewFolder()
+        File.WriteAllText(folder + "t1.tr", Transport.Replace("@6@", "@6.5@"))
+        File.WriteAllText(folder + "a1.at", Assignment)
+        Dim models = {(2, "t1.tr", {"4", "6,5", "8", "30"}), (3, "a1.at", {"9", "2", "7"})}
+        For Each model In models
+            Choose(model.Item1, "")
+            Forms.Form3.Show()
+            Answer(Sub() Forms.Form3.Botao10.PerformClick(), folder + model.Item2)
+            Dim firstRow = Forms.Form7.Grid1.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value))
+            Assert.That(firstRow, [Is].EqualTo({If(model.Item1 = 2, "F1", "T1")}.Concat(model.Item3)))
+            Assert.That(Forms.Form7.Grid1.CurrentCell, [Is].SameAs(Forms.Form7.Grid1.Item(1, 0)))
+            Forms.Form7.Close()
+        Next
+        Assert.That(CStr(Forms.Form1.NumFon) + CStr(Forms.Form1.NumDes), [Is].EqualTo("33"))
+    End Sub
+End Class

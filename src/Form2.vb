@@ -17,7 +17,7 @@ Public Class Form2
         Form1.Hide()
         If Form1.ChaveE = "N" Then
             Entrada.Text = ""
-            Call New ToolTip().SetToolTip(Entrada, "Click aqui e digite o modelo")
+            Call New ToolTip With {.ShowAlways = True}.SetToolTip(Entrada, "Click aqui e digite o modelo")
             Chave = 0
             Botao6.Visible = True
         End If

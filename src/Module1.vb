@@ -244,7 +244,7 @@ Module Module1
             Form1.Chaverro = 0
             XXX = File.ReadAllText(Form1.Pasta + Form1.guardanome + ".pl")
             Form2.Entrada.Text = XXX
-            Form1.ChaveE = "N"
+            Form1.ChaveE = "S"
             Form3.Close()
             Form4.Close()
             Form2.Show()
@@ -1538,10 +1538,10 @@ la9:
             End If
 
             ' When iterations are hidden (K1 = 1), the final tableau is still printed once. K1 is
-            ' cleared and u is set to S before the call.
+            ' cleared and u1 is set to S before the call.
             If K1 > 0 Then
                 K1 = 0
-                u = "S"
+                u1 = "S"
                 R22300()
             End If
             Form1.auxm1 = "</Table><P><B>ESTA SOLUÇÃO É ÓTIMA</B></P>"
@@ -2477,7 +2477,7 @@ la15:
         Form1.auxnet = Form1.auxnet + Form1.auxm1
 
 la20:
-        If u = "N" Then GoTo la22
+        If u1 = "N" Then GoTo la22
         If K1 = 1 Then GoTo la22
 
         Form1.auxm1 = "<TABLE WIDTH=930 BORDER=0 BORDERCOLOR=""#000000"" CELLPADDING=5 CELLSPACING=0>"

@@ -1,3 +1,6 @@
+''' <summary>
+''' Solving linear programs: Form4's options, then Module1.Resolver.
+''' </summary>
 Public Class LinearProgrammingTests
     ''' <summary>
     ''' The editor's own example.
@@ -6,28 +9,80 @@ Public Class LinearProgrammingTests
                            "x1 + 5 x2 + 7/5 x3 = 30" & vbCrLf & "3x2 + 8 x3  >= 18" & vbCrLf
 
     ''' <summary>
-    ''' Sets up a solve as Form3 and Form4 do: the model's text with its commas turned into points,
-    ''' then the options as Form4 stores them.
+    ''' Solves a model as Form3 hands it on (its commas turned into points) with Form4's options;
+    ''' gives the report.
     ''' </summary>
-    Private Shared Function Solve(model As String, ParamArray options As Integer()) As String
+    Private Shared Function Solve(model As String, Optional every As Boolean = True, Optional sensitivity As Boolean = False,
+                                  Optional coefficients As Boolean = True, Optional artificials As Boolean = False) As String
         Forms.Form1.Dados = model.Replace(",", ".")
-        For i = 1 To 4
-            Forms.Form1.respcheck(i) = options(i - 1)
-        Next
-        Answer(Sub() PLinear.Module1.Resolver())
+        Forms.Form4.Show()
+        Forms.Form4.Opcao1.Checked = every
+        Forms.Form4.Opcao2.Checked = sensitivity
+        Forms.Form4.Opcao3.Checked = coefficients
+        Forms.Form4.Opcao4.Checked = artificials
+        Answer(Sub() Forms.Form4.Botao13.PerformClick())
+        Assert.That(Forms.Form5.Visible)
         Forms.Form5.Close()
         Return Forms.Form1.auxnet
+    End Function
+
+    Private Shared Function LastSolution(report As String) As String
+        Return report.Substring(report.LastIndexOf("SOLUÇÃO  BÁSICA"))
     End Function
 
     <Test>
     Public Sub TheEditorsExampleSolvesToItsOptimum()
         Dim folder = NewFolder()
-        Dim report = Solve(Example, 1, 0, 1, 0)
-        Dim final = report.Substring(report.LastIndexOf("SOLUÇÃO  BÁSICA"))
+        Dim final = LastSolution(Solve(Example))
         StringAssert.Contains("X2&nbsp;=&nbsp; 40/9 ", final)
         StringAssert.Contains("X3&nbsp;=&nbsp; 50/9 ", final)
         StringAssert.Contains("Z&nbsp;=&nbsp; 0<", final)
         StringAssert.Contains("ESTA SOLUÇÃO É ÓTIMA", final)
         StringAssert.Contains("ESTA SOLUÇÃO É ÓTIMA", File.ReadAllText(folder + "Entrada.html"))
+    End Sub
+
+    <Test>
+    Public Sub AMinimumIsFoundThroughBothPhases()
+        NewFolder()
+        Dim final = LastSolution(Solve("Min 2x1 + 3x2" & vbCrLf & "x1 + x2 >= 4" & vbCrLf & "x1 + 3x2 >= 6" & vbCrLf))
+        StringAssert.Contains("X1&nbsp;=&nbsp;3<", final)
+        StringAssert.Contains("X2&nbsp;=&nbsp;1<", final)
+        StringAssert.Contains("Z&nbsp;=&nbsp; 9<", final)
+        StringAssert.Contains("ESTA SOLUÇÃO É ÓTIMA", final)
+    End Sub
+
+    <Test>
+    Public Sub InfeasibleAndUnboundedModelsAreSaidToBeSo()
+        NewFolder()
+        Dim infeasible = Solve("Max x1 + x2" & vbCrLf & "x1 + x2 <= 2" & vbCrLf & "x1 + x2 >= 5" & vbCrLf)
+        StringAssert.Contains("SEM SOLUÇÃO PRATICÁVEL", infeasible)
+        StringAssert.DoesNotContain("ÓTIMA", infeasible)
+        Dim unbounded = Solve("Max x1 + x2" & vbCrLf & "x1 - x2 <= 2" & vbCrLf)
+        StringAssert.Contains("SOLUÇÃO ILIMITADA", unbounded)
+        StringAssert.DoesNotContain("ÓTIMA", unbounded)
+    End Sub
+
+    <Test>
+    Public Sub Form4sOptionsChangeTheReport()
+        NewFolder()
+        Dim plain = Solve(Example)
+        Dim lastOnly = Solve(Example, every:=False)
+        Assert.That(Text.RegularExpressions.Regex.Matches(plain, "SOLUÇÃO  BÁSICA").Count, [Is].EqualTo(5))
+        Assert.That(Text.RegularExpressions.Regex.Matches(lastOnly, "SOLUÇÃO  BÁSICA").Count, [Is].EqualTo(1))
+        StringAssert.Contains("Z&nbsp;=&nbsp; 0<", LastSolution(lastOnly))
+        StringAssert.Contains("F.OBJETIVO", LastSolution(lastOnly))
+
+        Dim valuesOnly = Solve(Example, coefficients:=False)
+        Assert.That(Text.RegularExpressions.Regex.Matches(valuesOnly, "SOLUÇÃO  BÁSICA").Count, [Is].EqualTo(5))
+        StringAssert.DoesNotContain("F.OBJETIVO", valuesOnly)
+        StringAssert.Contains("F.OBJETIVO", plain)
+
+        StringAssert.DoesNotContain("SENSIBILIDADE", plain)
+        StringAssert.Contains("SENSIBILIDADE", Solve(Example, sensitivity:=True))
+
+        Dim phaseTwo = plain.Substring(plain.IndexOf("DA FASE II"))
+        StringAssert.DoesNotContain("<B>A2<", phaseTwo)
+        Dim kept = Solve(Example, artificials:=True)
+        StringAssert.Contains("<B>A2<", kept.Substring(kept.IndexOf("DA FASE II")))
     End Sub
 End Class

@@ -16,18 +16,6 @@ Public Class GridTests
                grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value))).ToArray()
     End Function
 
-    ''' <summary>
-    ''' Fills Form7's grid as a user types it, a row a line, cells apart by spaces.
-    ''' </summary>
-    Private Shared Sub Fill(ParamArray rows As String())
-        For i = 0 To rows.Length - 1
-            Dim cells = rows(i).Split(" "c)
-            For j = 0 To cells.Length - 1
-                Forms.Form7.Grid1.Rows(i).Cells(j + 1).Value = cells(j)
-            Next
-        Next
-    End Sub
-
     <Test>
     Public Sub Form6AsksForBothCountsThenOpensTheirGrid()
         Choose(2, "Transportes")
@@ -53,70 +41,57 @@ Public Class GridTests
         Forms.Form7.Close()
     End Sub
 
-    <Test>
-    Public Sub SavingATransportGridWritesItsText()
-        Dim folder = NewFolder()
-        Choose(2, "Transportes")
-        Forms.Form1.NumFon = 2
-        Forms.Form1.NumDes = 3
+    ''' <summary>
+    ''' Opens Form7 for a new model of the size of rows, as Form6 does, and fills it as a user types
+    ''' it: a row a line, cells apart by spaces.
+    ''' </summary>
+    Private Shared Sub OpenGrid(modelo As Short, rows As String())
+        Choose(modelo, "")
+        Dim margins = If(modelo = 2, 1, 0)
+        Forms.Form1.NumFon = rows.Length - margins
+        Forms.Form1.NumDes = rows(0).Split(" "c).Length - margins
         Forms.Form7.Show()
-        Fill("4 6 8 30", "5 3 7 20", "15 25 10")
-        Answer(Sub() Forms.Form7.Botao1.PerformClick(), folder + "t1.tr")
-        Assert.That(Forms.Form1.Dados, [Is].EqualTo(Transport))
-        Assert.That(File.ReadAllText(folder + "t1.tr"), [Is].EqualTo(Transport))
-        Assert.That(Forms.Form3.Visible)
-        Forms.Form3.Close()
+        For i = 0 To rows.Length - 1
+            Dim cells = rows(i).Split(" "c)
+            For j = 0 To cells.Length - 1
+                Forms.Form7.Grid1.Rows(i).Cells(j + 1).Value = cells(j)
+            Next
+        Next
+    End Sub
 
-        Forms.Form7.Show()
-        Fill("m 6 8 30", "5 3 7 20", "15 25 10")
-        Answer(Sub() Forms.Form7.Botao1.PerformClick(), folder + "t2.tr")
-        Assert.That(File.ReadAllText(folder + "t2.tr"), [Is].EqualTo(Transport.Replace("#4@", "#M@")))
-        Forms.Form3.Close()
+    <Test>
+    Public Sub SavingAGridWritesItsText()
+        Dim folder = NewFolder()
+        Dim grids = {(2S, {"4 6 8 30", "5 3 7 20", "15 25 10"}, Transport, "t1.tr"),
+                     (2S, {"m 6 8 30", "5 3 7 20", "15 25 10"}, Transport.Replace("#4@", "#M@"), "t2.tr"),
+                     (3S, {"9 2 7", "6 4 3", "5 8 1"}, Assignment, "a1.at")}
+        For Each grid In grids
+            OpenGrid(grid.Item1, grid.Item2)
+            Answer(Sub() Forms.Form7.Botao1.PerformClick(), folder + grid.Item4)
+            Assert.That(Forms.Form1.Dados, [Is].EqualTo(grid.Item3))
+            Assert.That(File.ReadAllText(folder + grid.Item4), [Is].EqualTo(grid.Item3))
+            Assert.That(Forms.Form3.Visible)
+            Forms.Form3.Close()
+        Next
     End Sub
 
     <Test>
     Public Sub AFaultyCellIsNamedAndNothingIsSaved()
-        Dim faults = {({"4 6 8 30", "5 x 7 20", "15 25 10"}, "Valor não numérico na cela !!!"),
-                      ({"4 6 8 30", "5 3 -7- 20", "15 25 10"}, "Valor não numérico na cela !!!"),
-                      ({"4 6 901 30", "5 3 7 20", "15 25 10"}, "Custo maior que 900: 901"),
-                      ({"4 6 8 100000", "5 3 7 20", "15 25 10"}, "Disponibilidade maior que 99999: 100000"),
-                      ({"4 6 8 30", "5 3 7 20", "15 100000 10"}, "Necessidade maior que 99999: 100000"),
-                      ({"4 6 8 30", "5 3 7 20", "15  10"}, "Cela deixada em branco !!")}
-        Choose(2, "Transportes")
-        Forms.Form1.NumFon = 2
-        Forms.Form1.NumDes = 3
-        Forms.Form7.Show()
+        Dim faults = {(2S, {"4 6 8 30", "5 x 7 20", "15 25 10"}, "Valor não numérico na cela !!!"),
+                      (2S, {"4 6 8 30", "5 3 -7- 20", "15 25 10"}, "Valor não numérico na cela !!!"),
+                      (2S, {"4 6 901 30", "5 3 7 20", "15 25 10"}, "Custo maior que 900: 901"),
+                      (2S, {"4 6 8 100000", "5 3 7 20", "15 25 10"}, "Disponibilidade maior que 99999: 100000"),
+                      (2S, {"4 6 8 30", "5 3 7 20", "15 100000 10"}, "Necessidade maior que 99999: 100000"),
+                      (2S, {"4 6 8 30", "5 3 7 20", "15  10"}, "Cela deixada em branco !!"),
+                      (3S, {"9 2 7", "6 4 3", "5 8 901"}, "Custo maior que 900: 901")}
         For Each fault In faults
             Forms.Form1.Dados = ""
-            Fill(fault.Item1)
-            Assert.That(Answer(Sub() Forms.Form7.Botao1.PerformClick()), [Is].EqualTo({fault.Item2}))
+            OpenGrid(fault.Item1, fault.Item2)
+            Assert.That(Answer(Sub() Forms.Form7.Botao1.PerformClick()), [Is].EqualTo({fault.Item3}))
             Assert.That(Forms.Form1.Dados, [Is].Empty)
             Assert.That(Forms.Form7.Visible)
+            Forms.Form7.Close()
         Next
-        Forms.Form7.Close()
-
-        Choose(3, "Atribuição")
-        Forms.Form1.NumFon = 3
-        Forms.Form1.NumDes = 3
-        Forms.Form7.Show()
-        Fill("9 2 7", "6 4 3", "5 8 901")
-        Assert.That(Answer(Sub() Forms.Form7.Botao1.PerformClick()), [Is].EqualTo({"Custo maior que 900: 901"}))
-        Assert.That(Forms.Form1.Dados, [Is].Empty)
-        Forms.Form7.Close()
-    End Sub
-
-    <Test>
-    Public Sub SavingAnAssignmentGridWritesItsText()
-        Dim folder = NewFolder()
-        Choose(3, "Atribuição")
-        Forms.Form1.NumFon = 3
-        Forms.Form1.NumDes = 3
-        Forms.Form7.Show()
-        Fill("9 2 7", "6 4 3", "5 8 1")
-        Answer(Sub() Forms.Form7.Botao1.PerformClick(), folder + "a1.at")
-        Assert.That(Forms.Form1.Dados, [Is].EqualTo(Assignment))
-        Assert.That(File.ReadAllText(folder + "a1.at"), [Is].EqualTo(Assignment))
-        Forms.Form3.Close()
     End Sub
 
     <Test>

@@ -20,10 +20,7 @@ Public Class LinearProgrammingTests
         Forms.Form4.Opcao2.Checked = sensitivity
         Forms.Form4.Opcao3.Checked = coefficients
         Forms.Form4.Opcao4.Checked = artificials
-        Answer(Sub() Forms.Form4.Botao13.PerformClick())
-        Assert.That(Forms.Form5.Visible)
-        Forms.Form5.Close()
-        Return Forms.Form1.auxnet
+        Return Report(Forms.Form4.Botao13)
     End Function
 
     Private Shared Function LastSolution(report As String) As String
@@ -54,12 +51,13 @@ Public Class LinearProgrammingTests
     <Test>
     Public Sub InfeasibleAndUnboundedModelsAreSaidToBeSo()
         NewFolder()
-        Dim infeasible = Solve("Max x1 + x2" & vbCrLf & "x1 + x2 <= 2" & vbCrLf & "x1 + x2 >= 5" & vbCrLf)
-        StringAssert.Contains("SEM SOLUÇÃO PRATICÁVEL", infeasible)
-        StringAssert.DoesNotContain("ÓTIMA", infeasible)
-        Dim unbounded = Solve("Max x1 + x2" & vbCrLf & "x1 - x2 <= 2" & vbCrLf)
-        StringAssert.Contains("SOLUÇÃO ILIMITADA", unbounded)
-        StringAssert.DoesNotContain("ÓTIMA", unbounded)
+        Dim models = {("Max x1 + x2" & vbCrLf & "x1 + x2 <= 2" & vbCrLf & "x1 + x2 >= 5" & vbCrLf, "SEM SOLUÇÃO PRATICÁVEL"),
+                      ("Max x1 + x2" & vbCrLf & "x1 - x2 <= 2" & vbCrLf, "SOLUÇÃO ILIMITADA")}
+        For Each model In models
+            Dim report = Solve(model.Item1)
+            StringAssert.Contains(model.Item2, report)
+            StringAssert.DoesNotContain("ÓTIMA", report)
+        Next
     End Sub
 
     <Test>

@@ -51,6 +51,16 @@ Friend Module Modal
         Return messages
     End Function
 
+    ''' <summary>
+    ''' Clicks the button that solves, then gives the report that Form5 was opened with.
+    ''' </summary>
+    Friend Function Report(solve As Button) As String
+        Answer(Sub() solve.PerformClick())
+        Assert.That(Forms.Form5.Visible)
+        Forms.Form5.Close()
+        Return Forms.Form1.auxnet
+    End Function
+
     Private Iterator Function Inside(parent As Control) As IEnumerable(Of Control)
         For Each child As Control In parent.Controls
             Yield child

@@ -18,11 +18,9 @@ Public Class TransportAndAssignmentTests
         Forms.Form8.RadioButton4.Checked = Not maximize
         Dim methods = {Forms.Form8.RadioButton1, Forms.Form8.RadioButton2, Forms.Form8.RadioButton3}
         If modelo = 2 Then methods(method - 1).Checked = True
-        Answer(Sub() Forms.Form8.Button1.PerformClick())
-        Assert.That(Forms.Form5.Visible)
-        Forms.Form5.Close()
-        Assert.That(File.ReadAllText(Forms.Form1.Pasta + "Entrada.html"), [Is].EqualTo(Forms.Form1.auxnet + vbCrLf))
-        Return Forms.Form1.auxnet
+        Dim solved = Report(Forms.Form8.Button1)
+        Assert.That(File.ReadAllText(Forms.Form1.Pasta + "Entrada.html"), [Is].EqualTo(solved + vbCrLf))
+        Return solved
     End Function
 
     Private Shared Function Optimum(report As String) As String

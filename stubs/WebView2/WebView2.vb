@@ -75,7 +75,7 @@ Namespace Microsoft.Web.WebView2.WinForms
             Dim info As New ProcessStartInfo(program, arguments) With {.UseShellExecute = False,
                 .RedirectStandardOutput = True, .RedirectStandardError = True}
             Using p = Process.Start(info)
-                Dim errors = p.StandardError.ReadToEndAsync()
+                p.StandardError.ReadToEndAsync()
                 Dim text = p.StandardOutput.ReadToEnd()
                 p.WaitForExit()
                 Return text

@@ -78,9 +78,11 @@ Saida:
         Next i
 Saida1:
         ' Column 0 holds the read-only row labels, so the first editable cell is made the current
-        ' one, with no edit left open on a label.
+        ' one, with no edit left open on a label, nor on that cell: a click on it then starts a new
+        ' edit with its text selected, and what is typed replaces the text.
         Grid1.CancelEdit()
         Grid1.CurrentCell = Grid1.Item(1, 0)
+        Grid1.EndEdit()
     End Sub
 
     Private Sub Botao1_Click(sender As Object, e As EventArgs) Handles Botao1.Click

@@ -28,6 +28,7 @@ Public Class GridTests
         Forms.Form6.Button1.PerformClick()
         Assert.That(Labels(Forms.Form7.Grid1), [Is].EqualTo({"F/D", "D1", "D2", "D3", "Disp.", "F1", "F2", "Nec."}))
         Assert.That(Forms.Form7.Grid1.CurrentCell, [Is].SameAs(Forms.Form7.Grid1.Item(1, 0)))
+        Assert.That(Forms.Form7.Grid1.IsCurrentCellInEditMode, [Is].False)
         Forms.Form7.Close()
 
         Choose(3, "Atribuição")
@@ -38,6 +39,7 @@ Public Class GridTests
         Forms.Form6.Button1.PerformClick()
         Assert.That(Labels(Forms.Form7.Grid1), [Is].EqualTo({"T/M", "M1", "M2", "M3", "T1", "T2"}))
         Assert.That(Forms.Form7.Grid1.CurrentCell, [Is].SameAs(Forms.Form7.Grid1.Item(1, 0)))
+        Assert.That(Forms.Form7.Grid1.IsCurrentCellInEditMode, [Is].False)
         Forms.Form7.Close()
     End Sub
 
@@ -107,6 +109,7 @@ Public Class GridTests
             Dim firstRow = Forms.Form7.Grid1.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value))
             Assert.That(firstRow, [Is].EqualTo({If(model.Item1 = 2, "F1", "T1")}.Concat(model.Item3)))
             Assert.That(Forms.Form7.Grid1.CurrentCell, [Is].SameAs(Forms.Form7.Grid1.Item(1, 0)))
+            Assert.That(Forms.Form7.Grid1.IsCurrentCellInEditMode, [Is].False)
             Forms.Form7.Close()
         Next
         Assert.That(CStr(Forms.Form1.NumFon) + CStr(Forms.Form1.NumDes), [Is].EqualTo("33"))

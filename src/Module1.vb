@@ -459,13 +459,13 @@ Module Module1
             lst(i) = lst(i).Replace(",", ".")
         Next
 
-        Dim lineCount1 As Integer = lst.Length - 1
+        Dim lineCount1 As Integer = Math.Min(lst.Length - 1, 39)
         For i = 0 To lineCount1
             IARQ = IARQ + 1
             Arquivo(IARQ) = lst(i)
         Next
         ' ### marks the end of the model for Learquivo. Arquivo goes up to index 41, so at most 40
-        ' lines fit together with the marker.
+        ' lines are kept together with the marker; more than 10 constraints is refused anyway.
         IARQ = IARQ + 1
         Arquivo(IARQ) = "###"
     End Sub
@@ -524,7 +524,7 @@ Module Module1
 
 
         Dim objetivo As String = Left(FO, 3) + " "
-        objetivo += Right(FO, Len(FO) - 3)
+        objetivo += Mid(FO, 4)
 
         Form1.auxm1 = "<Table>"
         Form1.auxnet = Form1.auxnet + Form1.auxm1
@@ -537,7 +537,7 @@ Module Module1
         ' 3X and MAX3X read the same.
         If FO <> "" Then
             u = UCase(Left(FO, 3))
-            FO = Right(FO, Len(FO) - 3)
+            FO = Mid(FO, 4)
 
             If u = "MAX" Then
                 K4 = 0
@@ -731,6 +731,13 @@ la:
                     End If
                     C2NUM(NR) = valor
                     If ibarra = 1 Then
+                        If valor = 0 Then
+                            prompt = "ERRO NA FUNÇÃO OBJETIVO"
+
+                            AchouErro()
+                            Form1.Chaverro = 1
+                            Exit Sub
+                        End If
                         C2NUM(NR) = Gvalor
                         c2den(NR) = valor
                     End If
@@ -807,6 +814,13 @@ la:
         End If
         C2NUM(NR) = valor
         If ibarra = 1 Then
+            If valor = 0 Then
+                prompt = "ERRO NA FUNÇÃO OBJETIVO"
+
+                AchouErro()
+                Form1.Chaverro = 1
+                Exit Sub
+            End If
             C2NUM(NR) = Gvalor
             c2den(NR) = valor
         End If
@@ -1094,9 +1108,16 @@ la3:
 la4:
 
             ' For a fraction coefficient, Gvalor holds the part before / and valor the part after
-            ' it, so 3/4X stores 3 over 4.
+            ' it, so 3/4X stores 3 over 4. A denominator of 0 is refused.
             ANUM(M, k) = valor
             If ibarra = 1 Then
+                If valor = 0 Then
+                    prompt = "ERRO NA RESTRIÇÃO " + Str(M)
+
+                    AchouErro()
+                    Form1.Chaverro = 1
+                    Exit Sub
+                End If
                 ANUM(M, k) = Gvalor
                 ADEN(M, k) = valor
             End If
@@ -1158,7 +1179,7 @@ la5:
 la6:
         ' The RHS may hold digits with one . or one /, and a + only as its first character. A -
         ' fails the digit test, so right-hand sides are never negative. For example, 3/4 gives
-        ' BNUM = 3 and BDEN = 4.
+        ' BNUM = 3 and BDEN = 4; a denominator of 0, or none, is refused.
         EX = Right(FO, Len(FO) - i)
 
 
@@ -1192,6 +1213,7 @@ la6:
             End If
         Next
         If ibarra = 1 Then
+            If Val(FO) = 0 Then GoTo la5
             BNUM(M) = Gvalor
             BDEN(M) = Val(FO)
         Else
@@ -1464,13 +1486,19 @@ la7a:   ' Inicio do laço das interações repetitivas
                     If ZMNUM / ZMDEN < 0 Then GoTo la5
                 End If
 
-                ' End of phase I. Phase II starts only when W is exactly 0 and no artificial
-                ' variable is basic. Any other outcome leaves IA = 1 and leads to the message that
-                ' there is no feasible solution.
+                ' End of phase I. When W is 0, an artificial still basic at zero is pivoted out
+                ' through a model, slack or surplus column with a negative entry in its row, and
+                ' one whose row is zero in all those columns (a redundant constraint) stays basic
+                ' at zero. Phase II starts when none is left to pivot out. Any other outcome leaves
+                ' IA = 1 and leads to the message that there is no feasible solution.
                 If IP <> 0 Then
                     If OBNUM / OBDEN <= 0.0001 And OBNUM / OBDEN >= -0.0001 Then
                         For i = 1 To M
-                            If N6(i) - 9000 > 0 Then GoTo la11
+                            If N6(i) - 9000 > 0 Then
+                                For j = 1 To N - N2
+                                    If ANUM(i, j) <> 0 Then GoTo la11
+                                Next
+                            End If
                         Next
                         GoTo la9
 la11:
@@ -1478,7 +1506,7 @@ la11:
                         JM = 0
                         XM = 1.0E+35
 
-                        For j = 1 To N
+                        For j = 1 To N - N2
                             If ANUM(IM, j) / ADEN(IM, j) >= 0 Then GoTo la12
                             If K4 = 0 Then
                                 XXNUM = ZCNUM(j) * ADEN(IM, j)
@@ -1507,7 +1535,7 @@ la11:
                             JM = j
 la12:
                         Next j
-
+                        If JM > 0 Then GoTo la6
                     End If
                     IA = 1
                 End If
@@ -1550,7 +1578,8 @@ la9:
             Form1.auxm1 = "<P>&nbsp;</P>"
             Form1.auxnet = Form1.auxnet + Form1.auxm1
             ' Every basic column has zero C-Z, so M zeros are expected among the non-artificial
-            ' columns. Any other count is reported as more than one optimal solution.
+            ' columns, each artificial left basic at zero counting as one. Any other count is
+            ' reported as more than one optimal solution.
             IB = 0
             If ICHAR = 1 Then
                 NGA = NG - ITOAR
@@ -1562,6 +1591,9 @@ la9:
 
                     IB = IB + 1
                 End If
+            Next
+            For IL = 1 To M
+                If N6(IL) > 9000 Then IB = IB + 1
             Next
             If IB <> M Then
 

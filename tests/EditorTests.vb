@@ -36,7 +36,12 @@ Public Class EditorTests
                       ("Max x1 + x2" & vbCrLf & "x1 + x2 < 4", "ERRO NA RESTRICAO 1 : SINAL OU RHS INVÁLIDO"),
                       ("Max x1 + x2" & vbCrLf & "x1 + x2 <= 4" & vbCrLf & "x1 == 2", "ERRO NA RESTRICAO 2 : SINAL OU RHS INVÁLIDO"),
                       ("Max x1 + x2" & vbCrLf & "x1 + x2 <= -4", "ERRO NA RESTRICAO 1 : SINAL OU RHS INVÁLIDO"),
-                      ("Max x1 + x2 + x1", "FUNCAO OBJETIVO COM VARIAVEL DUPLICATA  X1")}
+                      ("Max x1 + x2 + x1", "FUNCAO OBJETIVO COM VARIAVEL DUPLICATA  X1"),
+                      ("Ma", "FALTA MIN OU MAX"),
+                      ("Max x1 + x2" & vbCrLf & "x1 + x2 <= 3/0", "ERRO NA RESTRICAO 1 : SINAL OU RHS INVÁLIDO"),
+                      ("Max x1 + x2" & vbCrLf & "3/0 x1 + x2 <= 3", "ERRO NA RESTRIÇÃO  1"),
+                      ("Max 3/0 x1 + x2", "ERRO NA FUNÇÃO OBJETIVO"),
+                      ("Max x1 + 3/0 x2", "ERRO NA FUNÇÃO OBJETIVO")}
         NewFolder()
         For Each fault In faults
             OpenEditor(fault.Item1)

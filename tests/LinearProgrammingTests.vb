@@ -61,6 +61,22 @@ Public Class LinearProgrammingTests
     End Sub
 
     <Test>
+    Public Sub AnArtificialLeftAtZeroAfterPhaseIStillLeadsToTheOptimum()
+        NewFolder()
+        ' The first is pivoted out through X2; the second stays, its row a sum of the other two.
+        Dim models = {("Min x1 + x2" & vbCrLf & "x1 + x2 = 2" & vbCrLf & "x1 + 2x2 + x3 = 2" & vbCrLf & "x3 >= 0" & vbCrLf, "X1&nbsp;=&nbsp;2<", "Z&nbsp;=&nbsp; 2<"),
+                      ("Max x1 + 2x2" & vbCrLf & "x1 + x2 = 2" & vbCrLf & "x1 - x2 = 0" & vbCrLf & "2x1 = 2" & vbCrLf, "X2&nbsp;=&nbsp;1<", "Z&nbsp;=&nbsp; 3<")}
+        For Each model In models
+            Dim final = LastSolution(Solve(model.Item1))
+            StringAssert.Contains(model.Item2, final)
+            StringAssert.Contains(model.Item3, final)
+            StringAssert.Contains("ESTA SOLUÇÃO É ÓTIMA", final)
+        Next
+        ' The artificial left basic counts among the basic columns: the optimum is the only one.
+        StringAssert.DoesNotContain("MAIS SOLUÇÕES", LastSolution(Forms.Form1.auxnet))
+    End Sub
+
+    <Test>
     Public Sub Form4sOptionsChangeTheReport()
         NewFolder()
         Dim plain = Solve(Example)

@@ -28,9 +28,9 @@ Public Class Form1
         ChaveResolver = "N"
         Label1.Text = "     PROGRAMAÇÃO LINEAR 2.0"
         Pasta = System.Windows.Forms.Application.ExecutablePath
-        ' Drops the last 12 characters of the executable path, so this gives the program's folder
-        ' only while the backslash plus file name is exactly 12 characters long.
-        Pasta = Mid(Pasta, 1, Len(Pasta) - 12)
+        ' Drops the separator and the file name from the executable path, giving the program's
+        ' folder whatever the file is called.
+        Pasta = Mid(Pasta, 1, Len(Pasta) - Len(System.IO.Path.GetFileName(Pasta)) - 1)
         EhAjuda = 0
         Pasta += "\Modelos\"
         If Not System.IO.Directory.Exists(Pasta) Then

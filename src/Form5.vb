@@ -18,7 +18,7 @@ Public Class Form5
                 Form1.EhAjuda = 0
                 Button2.Visible = False
                 Form1.Pasta1 = Application.ExecutablePath
-                Form1.Pasta1 = Mid(Form1.Pasta1, 1, Len(Form1.Pasta1) - 11)
+                Form1.Pasta1 = Mid(Form1.Pasta1, 1, Len(Form1.Pasta1) - Len(Path.GetFileName(Form1.Pasta1)))
                 ' A Modelo other than 1, 2 or 3 leaves Diret unset.
                 If Form1.Modelo = 1 Then
                     Diret = Form1.Pasta1 + "AjudaPL.pdf"
@@ -48,21 +48,25 @@ Public Class Form5
         Form3.Show()
     End Sub
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+    Private Async Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
 
         Dim ps As Microsoft.Web.WebView2.Core.CoreWebView2PrintSettings = WebView21.CoreWebView2.Environment.CreatePrintSettings
         Dim Diretorio As String
         Diretorio = Form1.Pasta + Form1.guardanome + ".pdf"
         ' An existing PDF with the same name is removed first so that the saved file replaces it.
         If File.Exists(Diretorio) Then File.Delete(Diretorio)
-        ps.PageHeight = 297
-        ps.PageWidth = 210
+        ' WebView2 takes the page size in inches: A4, 297 x 210 mm.
+        ps.PageHeight = 297 / 25.4
+        ps.PageWidth = 210 / 25.4
         ps.MarginTop = 0
         ps.MarginBottom = 0
         ps.MarginLeft = 0
         ps.MarginRight = 0
-        WebView21.CoreWebView2.PrintToPdfAsync(Diretorio, ps)
-        MsgBox("Arquivo PDF salvo em " + Diretorio, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, Form1.NomeModelo)
+        If Await WebView21.CoreWebView2.PrintToPdfAsync(Diretorio, ps) Then
+            MsgBox("Arquivo PDF salvo em " + Diretorio, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, Form1.NomeModelo)
+        Else
+            MsgBox("Problema na gravação do arquivo PDF " + Diretorio, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, Form1.NomeModelo)
+        End If
     End Sub
 
 End Class

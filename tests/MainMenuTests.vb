@@ -6,6 +6,8 @@ Public Class MainMenuTests
                        (Forms.Form1.Botao3, 3, "Atribuição")}
         For Each choice In choices
             Forms.Form1.Show()
+            ' Models are kept beside the running program, here the test runner, whatever its name.
+            Assert.That(Forms.Form1.Pasta, [Is].EqualTo(Path.GetDirectoryName(Application.ExecutablePath) + "\Modelos\"))
             choice.Item1.PerformClick()
             Assert.That(Forms.Form1.Modelo, [Is].EqualTo(choice.Item2))
             Assert.That(Forms.Form1.NomeModelo, [Is].EqualTo(choice.Item3))

@@ -20,9 +20,10 @@ Friend Module Modal
 
     ''' <summary>
     ''' Runs a step and gives the text of each message box it shows, closing them; a file dialog
-    ''' gets fileName, or is cancelled when there is none.
+    ''' gets fileName, or is cancelled when there is none. A step that goes on after it returns is
+    ''' waited for until it has shown awaited messages.
     ''' </summary>
-    Friend Function Answer(stepTaken As Action, Optional fileName As String = Nothing) As List(Of String)
+    Friend Function Answer(stepTaken As Action, Optional fileName As String = Nothing, Optional awaited As Integer = 0) As List(Of String)
         Dim messages As New List(Of String)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick,
@@ -45,6 +46,11 @@ Friend Module Modal
         Try
             stepTaken()
             Application.DoEvents()
+            Dim waiting = Stopwatch.StartNew()
+            Do While messages.Count < awaited And waiting.Elapsed.TotalSeconds < 120
+                Threading.Thread.Sleep(50)
+                Application.DoEvents()
+            Loop
         Finally
             timer.Dispose()
         End Try

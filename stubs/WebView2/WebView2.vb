@@ -115,13 +115,16 @@ Namespace Microsoft.Web.WebView2.Core
         End Sub
 
         ''' <summary>
-        ''' Prints the page it holds to ResultFilePath through chromium, headless; true when the
-        ''' file is there.
+        ''' Prints the page it holds to ResultFilePath through chromium, headless, with the page
+        ''' size and margins of printSettings as the page's @page rule; true when the file is there.
         ''' </summary>
         Public Function PrintToPdfAsync(ResultFilePath As String, printSettings As CoreWebView2PrintSettings) As Task(Of Boolean)
             Dim html = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() + ".html")
             Dim profile = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-            File.WriteAllText(html, Page)
+            Dim inches = Function(value As Double) value.ToString(Globalization.CultureInfo.InvariantCulture) + "in "
+            File.WriteAllText(html, Page + "<style>@page { size: " + inches(printSettings.PageWidth) + inches(printSettings.PageHeight) +
+                "; margin: " + inches(printSettings.MarginTop) + inches(printSettings.MarginRight) +
+                inches(printSettings.MarginBottom) + inches(printSettings.MarginLeft) + "}</style>")
             Return Task.Run(
                 Function()
                     WinForms.WebView2.Run("chromium", "--headless --no-sandbox --disable-gpu --no-first-run" +
@@ -168,7 +171,7 @@ Namespace Microsoft.Web.WebView2.Core
     End Class
 
     ''' <summary>
-    ''' Kept as given; chromium prints with its own page size and margins.
+    ''' Sizes in inches, as the real control takes them.
     ''' </summary>
     Public Class CoreWebView2PrintSettings
         Public Property PageHeight As Double

@@ -105,7 +105,7 @@ Saida1:
                 ' The bottom-right "###" cell is never saved. Reaching it jumps out of both loops,
                 ' so the demand row keeps its trailing "@".
                 If i = Form1.NumFon And j = Form1.NumDes + 1 Then GoTo Saida2
-                TextoG = Grid1.Rows(i).Cells(j).Value
+                TextoG = Convert.ToString(Grid1.Rows(i).Cells(j).Value)
                 ' Transport files store decimal points as commas.
                 TextoG = TextoG.Replace(".", ",")
                 TextoG = TextoG.Replace("m", "M")
@@ -194,7 +194,7 @@ Continua1:
 Imprimea:
         For i = 0 To Form1.NumFon - 1
             For j = 1 To Form1.NumDes
-                TextoG = Grid1.Rows(i).Cells(j).Value
+                TextoG = Convert.ToString(Grid1.Rows(i).Cells(j).Value)
                 ' Assignment files store decimal commas as points, the reverse of transport files.
                 TextoG = TextoG.Replace(",", ".")
                 TextoG = TextoG.Replace("m", "M")
@@ -375,8 +375,9 @@ Continua3:
         ChaveNum = "S"
     End Sub
     ''' <summary>
-    ''' Accepts only digits, ".", ",", "+" and "-", rejects a lone "-", and allows at most one each
-    ''' of ".", "-" and "+". An empty string passes; callers check for blanks afterwards.
+    ''' Accepts only digits, ".", ",", "+" and "-", rejects a lone "-", and allows at most one
+    ''' decimal separator ("." or ","), one "-" and one "+". An empty string passes; callers check
+    ''' for blanks afterwards.
     ''' </summary>
     Public Sub Enumero(s)
         Dim NN As Int16
@@ -399,7 +400,7 @@ Continua3:
         End If
         conta = 0
         For ch = 1 To s.Length
-            If Mid(s, ch, 1) = "." Then
+            If Mid(s, ch, 1) = "." Or Mid(s, ch, 1) = "," Then
                 conta += 1
             End If
         Next

@@ -1585,7 +1585,7 @@ L340:
             valor = Val(DFUNC(i))
             valor = Math.Round(valor, 2)
             FO = CStr(valor)
-            FO = FO.Replace(".", ".")
+            FO = FO.Replace(".", ",")
             Form1.auxm1 = "<td Class=" + """" + "normalp" + """" + ">" + FO + "</td>"
             Form1.auxnet = Form1.auxnet + Form1.auxm1
             Form1.auxm1 = "</tr>"
@@ -1600,7 +1600,7 @@ L340:
             valor = Val(NFUNC(j))
             valor = Math.Round(valor, 2)
             FO = CStr(valor)
-            FO = FO.Replace(".", ".")
+            FO = FO.Replace(".", ",")
             Form1.auxm1 = "<td Class=" + """" + "normalp" + """" + ">" + FO + "</td>"
             Form1.auxnet = Form1.auxnet + Form1.auxm1
         Next j
@@ -1861,7 +1861,7 @@ L340:
                     VFUNC(i, JJ) = "-M" + "+" + aux11
                     GoTo yy
                 End If
-                If abc > 9999 And abc < 1998 Then
+                If abc > 9999 And abc < 19998 Then
                     abc = abc - 9999
                     abc = Math.Round(abc, 2)
                     aux11 = abc
@@ -1934,7 +1934,7 @@ yy:
                 DFUNC(i) = "-M" + "+" + aux11
                 GoTo yyy1
             End If
-            If abc > 9999 And abc < 1998 Then
+            If abc > 9999 And abc < 19998 Then
                 abc = abc - 9999
                 abc = Math.Round(abc, 2)
                 aux11 = abc

@@ -94,6 +94,13 @@ Public Class GridTests
             Assert.That(Forms.Form7.Visible)
             Forms.Form7.Close()
         Next
+        ' A cell the user clears holds the grid's DataSourceNullValue, DBNull.
+        For Each modelo In {2S, 3S}
+            OpenGrid(modelo, If(modelo = 2, {"4 6 30", "5 3 20", "15 25"}, {"9 2", "6 4"}))
+            Forms.Form7.Grid1.Rows(1).Cells(1).Value = DBNull.Value
+            Assert.That(Answer(Sub() Forms.Form7.Botao1.PerformClick()), [Is].EqualTo({"Cela deixada em branco !!"}))
+            Forms.Form7.Close()
+        Next
     End Sub
 
     <Test>

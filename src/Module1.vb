@@ -731,13 +731,6 @@ la:
                     End If
                     C2NUM(NR) = valor
                     If ibarra = 1 Then
-                        If valor = 0 Then
-                            prompt = "ERRO NA FUNÇÃO OBJETIVO"
-
-                            AchouErro()
-                            Form1.Chaverro = 1
-                            Exit Sub
-                        End If
                         C2NUM(NR) = Gvalor
                         c2den(NR) = valor
                     End If
@@ -814,13 +807,6 @@ la:
         End If
         C2NUM(NR) = valor
         If ibarra = 1 Then
-            If valor = 0 Then
-                prompt = "ERRO NA FUNÇÃO OBJETIVO"
-
-                AchouErro()
-                Form1.Chaverro = 1
-                Exit Sub
-            End If
             C2NUM(NR) = Gvalor
             c2den(NR) = valor
         End If
@@ -834,9 +820,17 @@ la:
 
         End If
 la1:
-        ' Reduces fractional objective coefficients; whole numbers already have denominator 1.
+        ' Reduces fractional objective coefficients; whole numbers already have denominator 1. A
+        ' denominator of 0 is refused.
         For k = 1 To NR
             If c2den(k) <> 1 Then
+                If c2den(k) = 0 Then
+                    prompt = "ERRO NA FUNÇÃO OBJETIVO"
+
+                    AchouErro()
+                    Form1.Chaverro = 1
+                    Exit Sub
+                End If
                 s = C2NUM(k)
                 t = c2den(k)
                 Reduz()

@@ -87,7 +87,7 @@ Saida1:
 
     Private Sub Botao1_Click(sender As Object, e As EventArgs) Handles Botao1.Click
         Dim aux1
-        Dim openFileDialog1 As New SaveFileDialog() With
+        Dim saveFileDialog1 As New SaveFileDialog() With
                                             {
                                             .ValidateNames = True,
                                             .CheckPathExists = True
@@ -165,15 +165,15 @@ Saida2:
         XXX = XXX + "#"
         XXX = XXX.Replace(" ", "")
         Form1.Dados = XXX
-        openFileDialog1.InitialDirectory = Form1.Pasta
-        openFileDialog1.Filter = "Transportes files (*.tr)|*.tr"
-        openFileDialog1.Title = "Transportes - Digite o nome do Modelo a ser salvo"
-        openFileDialog1.OverwritePrompt = True
+        saveFileDialog1.InitialDirectory = Form1.Pasta
+        saveFileDialog1.Filter = "Transportes files (*.tr)|*.tr"
+        saveFileDialog1.Title = "Transportes - Digite o nome do Modelo a ser salvo"
+        saveFileDialog1.OverwritePrompt = True
         ' Cancelling the dialog still closes this window and returns to Form3, and Form1.Dados
         ' already holds the new text.
-        DialogResult = openFileDialog1.ShowDialog()
+        DialogResult = saveFileDialog1.ShowDialog()
         If DialogResult = Windows.Forms.DialogResult.OK Then
-            aux = openFileDialog1.FileName
+            aux = saveFileDialog1.FileName
             ' If the write fails, the message names the model and the window stays open with its
             ' entries.
             On Error GoTo Continua1
@@ -229,13 +229,13 @@ Saida3:
         XXX = XXX + "#"
         XXX = XXX.Replace(" ", "")
         Form1.Dados = XXX
-        openFileDialog1.InitialDirectory = Form1.Pasta
-        openFileDialog1.Filter = "Atribuição files (*.at)|*.at"
-        openFileDialog1.Title = "Atribuição - Digite o nome do Modelo a ser salvo"
-        openFileDialog1.OverwritePrompt = True
-        DialogResult = openFileDialog1.ShowDialog()
+        saveFileDialog1.InitialDirectory = Form1.Pasta
+        saveFileDialog1.Filter = "Atribuição files (*.at)|*.at"
+        saveFileDialog1.Title = "Atribuição - Digite o nome do Modelo a ser salvo"
+        saveFileDialog1.OverwritePrompt = True
+        DialogResult = saveFileDialog1.ShowDialog()
         If DialogResult = Windows.Forms.DialogResult.OK Then
-            aux = openFileDialog1.FileName
+            aux = saveFileDialog1.FileName
             On Error GoTo Continua3
             My.Computer.FileSystem.WriteAllText(aux, Form1.Dados, False)
             Me.Close()

@@ -41,7 +41,7 @@ Public Class Form1
     ''' <summary>
     ''' End stops the process at once, without the form closing events.
     ''' </summary>
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Botao4.Click
+    Private Sub Botao4_Click(sender As Object, e As EventArgs) Handles Botao4.Click
         End
     End Sub
 

@@ -86,7 +86,6 @@ Saida1:
     End Sub
 
     Private Sub Botao1_Click(sender As Object, e As EventArgs) Handles Botao1.Click
-        Dim aux1
         Dim saveFileDialog1 As New SaveFileDialog() With
                                             {
                                             .ValidateNames = True,
@@ -188,8 +187,7 @@ Saida2:
         End If
         Exit Sub
 Continua1:
-        aux1 = Form1.NomeModelo
-        MsgBox("Poblema na gravação do Modelo ", vbApplicationModal, aux1)
+        MsgBox("Poblema na gravação do Modelo ", vbApplicationModal, Form1.NomeModelo)
         Exit Sub
 Imprimea:
         For i = 0 To Form1.NumFon - 1
@@ -247,8 +245,7 @@ Saida3:
         End If
         Exit Sub
 Continua3:
-        aux1 = Form1.NomeModelo
-        MsgBox("Poblema na gravação do Modelo ", vbApplicationModal, aux1)
+        MsgBox("Poblema na gravação do Modelo ", vbApplicationModal, Form1.NomeModelo)
     End Sub
 
     Private Sub MontaTransE()

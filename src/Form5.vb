@@ -5,7 +5,7 @@ Public Class Form5
     Private Sub Form5_Load(sender As System.Object, e As EventArgs) Handles Me.Load
         ' CoreWebView2 is null until initialization completes, so all navigation happens in the
         ' CoreWebView2InitializationCompleted handler rather than here.
-        Dim environ = WebView21.EnsureCoreWebView2Async
+        WebView21.EnsureCoreWebView2Async()
         Button2.Visible = True
         Me.Text = Form1.NomeModelo + " - SOLUÇÃO"
     End Sub

@@ -101,6 +101,6 @@ Public Class Form6
         If Form1.Modelo = 3 Then
             ModName = "Atribuição"
         End If
-        Dim Resposta = MsgBox(Msg, MsgBoxStyle.ApplicationModal, ModName)
+        MsgBox(Msg, MsgBoxStyle.ApplicationModal, ModName)
     End Sub
 End Class

@@ -448,8 +448,7 @@ Module Module1
         ' Splitting on CR and LF separately with RemoveEmptyEntries drops blank lines and the
         ' empty piece between CR and LF.
         lst = txt.Split(New Char() {ControlChars.Lf, ControlChars.Cr}, StringSplitOptions.RemoveEmptyEntries)
-        Dim lineCount As Integer = lst.Length - 1
-        For i = 0 To lineCount
+        For i = 0 To lst.Length - 1
 
             lst(i) = (Trim(lst(i)))
             j = 1
@@ -459,8 +458,7 @@ Module Module1
             lst(i) = lst(i).Replace(",", ".")
         Next
 
-        Dim lineCount1 As Integer = Math.Min(lst.Length - 1, 39)
-        For i = 0 To lineCount1
+        For i = 0 To Math.Min(lst.Length - 1, 39)
             IARQ = IARQ + 1
             Arquivo(IARQ) = lst(i)
         Next

@@ -87,10 +87,8 @@ Module Module3
         Lista = Regex.Split(xxx, "\#")
         xxx = Lista(0)
         ListaFD = Regex.Split(xxx, "\@")
-        Dim XX = ListaFD(0)
-        M9 = CInt(XX)
-        Dim XY = ListaFD(1)
-        N9 = CInt(XY)
+        M9 = CInt(ListaFD(0))
+        N9 = CInt(ListaFD(1))
         xxx = Lista(1)
         m = 1
         xxx = Lista(m)

@@ -1,6 +1,4 @@
 Imports System.Runtime.CompilerServices
-Imports System.Runtime.Intrinsics
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement.StartPanel
 Imports Microsoft.VisualBasic.FileIO
 Imports Microsoft.VisualBasic.Logging
 Imports Microsoft.Web.WebView2.Core
